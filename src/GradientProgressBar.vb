@@ -1,0 +1,94 @@
+Class GradientProgressBar : Inherits Control
+    Private minimumValue As Integer
+    Private maximumValue As Integer
+    Private currentValue As Integer
+    Private outerPath As Drawing2D.GraphicsPath
+    Private innerPath As Drawing2D.GraphicsPath
+    Private fillPath As Drawing2D.GraphicsPath
+    Private outerRect As Rectangle
+    Private innerRect As Rectangle
+    Private outerBorderPen As Pen
+    Private innerBorderPen As Pen
+    Private backgroundBrush As SolidBrush
+    Private fillBrush As Drawing2D.LinearGradientBrush
+    Private glossBrush As Drawing2D.LinearGradientBrush
+    Private offset As Integer
+
+	Public Property Minimum() As Integer
+		Get
+			Return minimumValue
+		End Get
+		Set(ByVal value As Integer)
+			' Negative bounds throw before any field changes.
+			If value < 0 Then
+				Throw New Exception(Localization.TextDecoder.GetTextEntry020())
+			End If
+
+			minimumValue = value
+
+			' Raising the minimum drags the value and then the maximum up with it, so a minimum of
+			' 50 with maximum 30 leaves maximum 50.
+			If value > currentValue Then
+				currentValue = value
+			End If
+
+			If value > maximumValue Then
+				maximumValue = value
+			End If
+
+			Invalidate()
+		End Set
+	End Property
+
+	Public Property Maximum() As Integer
+		Get
+			Return maximumValue
+		End Get
+		Set(ByVal value As Integer)
+			If value < 0 Then
+				Throw New Exception(Localization.TextDecoder.GetTextEntry020())
+			End If
+
+			maximumValue = value
+
+			' Lowering the maximum pulls the value and the minimum down to it, so maximum 10 with
+			' value 40 leaves value 10.
+			If value < currentValue Then
+				currentValue = value
+			End If
+
+			If value < minimumValue Then
+				minimumValue = value
+			End If
+
+			Invalidate()
+		End Set
+	End Property
+
+	Public Property Value() As Integer
+		Get
+			Return currentValue
+		End Get
+		Set(ByVal newValue As Integer)
+			currentValue = newValue
+			Invalidate()
+		End Set
+	End Property
+
+	Private Sub Increment(ByVal amount As Integer)
+		Value += amount
+	End Sub
+
+	Sub New()
+		maximumValue = 100
+		' With Opaque and AllPaintingInWmPaint the background is not erased separately, and
+		' ResizeRedraw repaints on every resize.
+		SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.Opaque Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer, True)
+		' The bar cannot take focus.
+		SetStyle(ControlStyles.Selectable, False)
+
+		outerBorderPen = New Pen(Color.FromArgb(90, 90, 90))
+		innerBorderPen = New Pen(Color.FromArgb(55, 55, 55))
+		backgroundBrush = New SolidBrush(Color.FromArgb(70, 70, 70))
+	End Sub
+End Class

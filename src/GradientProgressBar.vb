@@ -91,4 +91,38 @@ Class GradientProgressBar : Inherits Control
 		innerBorderPen = New Pen(Color.FromArgb(55, 55, 55))
 		backgroundBrush = New SolidBrush(Color.FromArgb(70, 70, 70))
 	End Sub
+
+	Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+		MyBase.OnPaint(e)
+		Dim g As Graphics = e.Graphics
+		g.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
+		g.Clear(Parent.BackColor)
+		outerRect = New Rectangle(0, 0, Width - 1, Height - 1)
+		innerRect = New Rectangle(1, 1, Width - 3, Height - 3)
+		outerPath = GraphicsHelper.CreateRoundedPath(outerRect, 8)
+		innerPath = GraphicsHelper.CreateRoundedPath(innerRect, 8)
+		g.FillPath(backgroundBrush, outerPath)
+
+		' The fill covers the share (Value - Minimum) / (Maximum - Minimum) of the inner width; a Value
+		' above Maximum fills it all, and one at or below Minimum, or an empty range, fills nothing.
+		offset = 0
+		If maximumValue > minimumValue Then
+			offset = CInt((Math.Min(currentValue, maximumValue) - minimumValue) / (maximumValue - minimumValue) * innerRect.Width)
+		End If
+
+		If offset > 0 Then
+			fillPath = GraphicsHelper.CreateRoundedPath(New Rectangle(innerRect.X, innerRect.Y, offset, innerRect.Height), 8)
+			fillBrush = New Drawing2D.LinearGradientBrush(innerRect, Color.FromArgb(110, 170, 235), Color.FromArgb(40, 95, 180), 90.0F)
+			g.FillPath(fillBrush, fillPath)
+			' The gloss is a translucent gradient over the fill's upper half, kept inside its rounded ends.
+			Dim gloss As New Rectangle(innerRect.X, innerRect.Y, offset, innerRect.Height \ 2)
+			glossBrush = New Drawing2D.LinearGradientBrush(gloss, Color.FromArgb(80, Color.White), Color.FromArgb(15, Color.White), 90.0F)
+			g.SetClip(fillPath)
+			g.FillRectangle(glossBrush, gloss)
+			g.ResetClip()
+		End If
+
+		g.DrawPath(innerBorderPen, innerPath)
+		g.DrawPath(outerBorderPen, outerPath)
+	End Sub
 End Class

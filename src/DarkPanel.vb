@@ -25,8 +25,10 @@ Friend Class DarkPanel : Inherits ContainerControl
         ' clipped.
         Dim b As New Rectangle(0, 0, Width - 1, Height - 1)
 
-        g.FillRectangle(New SolidBrush(Color.FromArgb(50, 50, 50)), b)
-        g.DrawRectangle(New Pen(Color.FromArgb(87, 87, 87)), b)
+        Using fill As New SolidBrush(Color.FromArgb(50, 50, 50)), border As New Pen(Color.FromArgb(87, 87, 87))
+            g.FillRectangle(fill, b)
+            g.DrawRectangle(border, b)
+        End Using
     End Sub
 
 End Class

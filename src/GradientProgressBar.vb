@@ -120,9 +120,14 @@ Class GradientProgressBar : Inherits Control
 			g.SetClip(fillPath)
 			g.FillRectangle(glossBrush, gloss)
 			g.ResetClip()
+			fillPath.Dispose()
+			fillBrush.Dispose()
+			glossBrush.Dispose()
 		End If
 
 		g.DrawPath(innerBorderPen, innerPath)
 		g.DrawPath(outerBorderPen, outerPath)
+		outerPath.Dispose()
+		innerPath.Dispose()
 	End Sub
 End Class

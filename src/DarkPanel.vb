@@ -10,8 +10,8 @@ Friend Class DarkPanel : Inherits ContainerControl
     Sub New()
         ' Repaints fully on resize so the border follows the edges; double-buffered OnPaint avoids
         ' flicker.
-        SetStyle(CType(ControlStyles.ResizeRedraw Or ControlStyles.AllPaintingInWmPaint Or _
-                        ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer, ControlStyles), True)
+        SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.AllPaintingInWmPaint Or _
+                        ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer, True)
         BackColor = Color.FromArgb(50, 50, 50)
     End Sub
 #End Region

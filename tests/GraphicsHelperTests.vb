@@ -1,3 +1,6 @@
+' libgdiplus crashes when tests draw or measure text on several threads at once, so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class GraphicsHelperTests
     <Fact>
     Public Sub MeasureTextGivesPositiveSize()
